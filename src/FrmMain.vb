@@ -150,10 +150,10 @@ Partial Public Class FrmMain
         Me.gcTags.DataSource = Me.ds
         Me.gcTags.DataMember = "TagData"
 
-        ' Setting SelectedItem in code does not raise DropDownClosed. m_Destination stays
-        ' empty, so Submit does nothing until the drop-down is closed once. Enter in txtJobNbr
-        ' has no such check.
+        ' Setting SelectedItem in code does not raise DropDownClosed, so m_Destination is set
+        ' from the selected item here.
         Me.cbDestination.SelectedItem = "Unloading"
+        Me.m_Destination = CStr(Me.cbDestination.SelectedItem)
 
         Me.Add_UnloadBtnColumn(Me.gvTags)
 
@@ -169,11 +169,13 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Cleanup runs after the FormClosing event even if a handler set e.Cancel. The order is
-    ''' stack light off, then server, TagManager, and reader. The server and reader shutdowns
+    ''' window state saved, stack light off, then server, TagManager, and reader. The server and reader shutdowns
     ''' each block the UI thread for at least 2.5 s.
     ''' </summary>
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         MyBase.OnFormClosing(e)
+
+        Me.SaveWindowState()
 
         Create_G120_IO_Unload()
         Disconnect_MECC_Core_Control()

@@ -1,8 +1,8 @@
 Imports Westwind.Utilities
 Imports RenleTro.MicroIO
-Imports RenleTro.RFID
+Imports NorthernApex.RFID.Impinj
 Imports RenleTro.SerialNumbers
-Imports RenleTro.Windows.Forms
+Imports NorthernApex.Windows.Forms
 Imports RenleTro.OneWire
 Imports RenleTro.DateTime
 Imports System.ComponentModel
@@ -20,7 +20,7 @@ Partial Public Class FrmOptions
     ''' Set only in the constructor, so view-only mode cannot change while the form is alive.
     ''' </summary>
     Private ReadOnly mViewOnly As Boolean = False
-    Private ReadOnly mKeyboardButton As RenleTro.OnScreenKeyboardButton = New RenleTro.OnScreenKeyboardButton
+    Private ReadOnly mKeyboardButton As NorthernApex.OnScreenKeyboardButton = New NorthernApex.OnScreenKeyboardButton
     Private mValidator As FormValidator
 
     Public Sub New(ByVal ViewOnly As Boolean, ByRef mRFIDCtrl As LLRPControl)
@@ -54,20 +54,20 @@ Partial Public Class FrmOptions
 
         ' Cleared on every load, so a reopened form starts with no current page before the general
         ' panel is selected.
-        mCurrentTabPage = Nothing
+        pCurrentPanel = Nothing
 
-        SelectButton(btnGeneral)
+        MenuTableLayoutPanelHighlight(btnGeneral)
 
-        RenderButtonPanel(btnGeneral)
+        OptSetPanel(btnGeneral)
 
         'Setting up the form validator
-        mValidator = New FormValidator
+        pValidator = New FormValidator
         ' A new validator is built on each load, so this handler is attached once to that instance
         ' rather than stacked on an old one.
-        AddHandler mValidator.MovingFocusToControl, AddressOf MValidator_MovingFocusToControl
+        AddHandler pValidator.MovingFocusToControl, AddressOf MValidator_MovingFocusToControl
 
         ' Called last, after the validator and its handler exist.
-        LoadOptions()
+        OptUtility_Config()
     End Sub
 
 End Class

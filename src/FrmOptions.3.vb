@@ -70,8 +70,8 @@ Partial Public Class FrmOptions
     Private Sub btnOK_Click(c As Object, e As EventArgs) Handles btnOK.Click
         ' On a failed validation nothing is copied and DialogResult stays unset, so the dialog
         ' stays open.
-        If ValidateOptions() Then
-            GetOptionsFromForm()
+        If VerifyAppSettings() Then
+            SaveSettings()
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
@@ -84,7 +84,8 @@ Partial Public Class FrmOptions
     Private Sub OptPanelButtons_Click(c As Object, e As EventArgs) Handles btnIO.Click, btnSecurity.Click, btnRFIDReader.Click, btnGeneral.Click
         ' The handler is wired only to menu buttons. Any other sender would give Nothing.
         Dim U As Button = TryCast(c, Button)
-        OptShowPanel(U)
+        MenuTableLayoutPanelHighlight(U)
+        OptSetPanel(U)
     End Sub
 
 #Region "Security"
@@ -127,9 +128,9 @@ Partial Public Class FrmOptions
     Private Sub OptSetPanel(c As Button)
         If c IsNot Nothing Then
             Dim F As TabPage
-            ' Maps a menu button to its page by name: btnSecurity gives "tpg" + "Security" =
-            ' "tpgSecurity". A new menu button needs a page named to match.
-            F = TryCast(FindPanel(tbcPanels, "tpg" + c.Name.Substring(3)), TabPage)
+            ' Maps a menu button to its page by name: btnSecurity gives "tab" + "Security" =
+            ' "tabSecurity". A new menu button needs a page named to match.
+            F = TryCast(FindControl(tbcPanels, "tab" + c.Name.Substring(3)), TabPage)
             OptSetPanel(F, c)
         End If
     End Sub
@@ -143,7 +144,7 @@ Partial Public Class FrmOptions
                 If e Is Nothing Then
                     ' Called from the validator without a button, so the linked menu button is
                     ' looked up for the title.
-                    e = FindMenuButton(tlpMenu, PnlGetLinkedButtonName(c))
+                    e = FindLabelFromName(tlpMenu, NameOfActiveMenuTab(c))
                 End If
                 If e IsNot Nothing Then
                     lblOptionName.Text = e.Text + " Configuration"

@@ -34,7 +34,7 @@ Partial Public Class FrmOptions
             ' The tab is selected before the entry is focused because Select only takes focus when
             ' the control is visible, and an entry on a hidden tab page is not. The page is looked
             ' up by its Name, so renaming a tab page in the designer must be matched here.
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpApplication")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtCoreEndpointName.Select()
             Return False
         End If
@@ -48,7 +48,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpApplication")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtStationName.Select()
             Return False
         End If
@@ -62,7 +62,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpApplication")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtAssemblySuffixes.Select()
             Return False
         End If
@@ -76,7 +76,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpApplication")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtDisableReadTmr.Select()
             Return False
         End If
@@ -116,7 +116,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpApplication")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtTagCountResetTimer.Select()
             Return False
         End If
@@ -130,9 +130,9 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            ' The stack-light address sits on the advanced settings page rather than the
-            ' application page, so a different tab is brought forward here.
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpAdvancedSettings")
+            ' The stack-light address sits on the IO page rather than the general page, so a
+            ' different tab is brought forward here.
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabIO")
             txtIOIP.Select()
             Return False
         End If
@@ -150,7 +150,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt1RFIDPower.Select()
             Return False
         End If
@@ -164,7 +164,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt2RFIDPower.Select()
             Return False
         End If
@@ -178,7 +178,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt3RFIDPower.Select()
             Return False
         End If
@@ -192,7 +192,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt4RFIDPower.Select()
             Return False
         End If
@@ -206,7 +206,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt5RFIDPower.Select()
             Return False
         End If
@@ -220,7 +220,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt6RFIDPower.Select()
             Return False
         End If
@@ -234,7 +234,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt7RFIDPower.Select()
             Return False
         End If
@@ -248,7 +248,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt8RFIDPower.Select()
             Return False
         End If
@@ -257,14 +257,14 @@ Partial Public Class FrmOptions
         If IsControlValid(txtAnt1RxSensitivity) Then
         Else
             BigMessageBox.Show(
-                "Antenna 1 RFID Power Zero, blank or invalid.",
+                "Antenna 1 Rx Sensitivity is zero, blank or invalid.",
                 "Entry Error",
                 MessageBoxButtons.OK,
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
-            txtAnt1RFIDPower.Select()
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
+            txtAnt1RxSensitivity.Select()
             Return False
         End If
 
@@ -277,7 +277,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt2RxSensitivity.Select()
             Return False
         End If
@@ -291,7 +291,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt3RxSensitivity.Select()
             Return False
         End If
@@ -305,7 +305,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt4RxSensitivity.Select()
             Return False
         End If
@@ -319,7 +319,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt5RxSensitivity.Select()
             Return False
         End If
@@ -333,7 +333,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt6RxSensitivity.Select()
             Return False
         End If
@@ -347,7 +347,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt7RxSensitivity.Select()
             Return False
         End If
@@ -361,7 +361,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtAnt8RxSensitivity.Select()
             Return False
         End If
@@ -375,13 +375,21 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpReader")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtReaderIP.Select()
             Return False
         End If
         ' Reached only when every check above has passed.
         Return True
 
+    End Function
+
+    ''' <summary>
+    ''' True only when the form's validator vouches for the entry; an entry it holds no rule for
+    ''' fails.
+    ''' </summary>
+    Private Function IsControlValid(c As Control) As Boolean
+        Return pValidator.IsValid(c)
     End Function
 
     ''' <summary>
@@ -498,14 +506,24 @@ Partial Public Class FrmOptions
     End Sub
 
     ''' <summary>
-    ''' Replaces the first three characters of the tab page's Name with "lbl", so a page named
-    ''' "tabReader" maps to "lblReader". A name shorter than three characters throws
+    ''' Replaces the first three characters of the tab page's Name with "btn", so a page named
+    ''' "tabGeneral" maps to "btnGeneral". A name shorter than three characters throws
     ''' ArgumentOutOfRangeException, and c must not be Nothing. The result must equal a menu
     ''' control's Name for FindLabelFromName to find it.
     ''' </summary>
     Private Function NameOfActiveMenuTab(c As TabPage) As String
-        Return "lbl" & c.Name.Substring(3)
+        Return "btn" & c.Name.Substring(3)
     End Function
+
+    ''' <summary>
+    ''' Marks the highlighted menu button with a thick dark border and gives the others a thin one.
+    ''' </summary>
+    Private Sub PointerBorder(c As Button)
+        For Each bb As Button In tlpMenu.Controls
+            bb.FlatAppearance.BorderColor = If(bb Is c, Color.DarkGreen, SystemColors.ControlDark)
+            bb.FlatAppearance.BorderSize = If(bb Is c, 3, 1)
+        Next
+    End Sub
 
 #End Region
 
