@@ -283,7 +283,7 @@ Public Class JobTests
                                      o.txtStationName.Text = "Door 7"
                                      o.btnOK.PerformClick()
                                      seen.Add(o.tbcPanels.SelectedTab.Name & "|" & (o.ActiveControl Is o.txtIOIP))
-                                     o.txtIOIP.Text = "127.0.0.1"
+                                     o.txtIOIP.Text = "127.0.0.2"
                                      o.txtRescanResetTimer.Text = "20"
                                      o.btnOK.PerformClick()
                                  End Sub).Box().Box()
@@ -292,7 +292,7 @@ Public Class JobTests
                              End Using
                              Assert.Equal({"tabGeneral", "tabIO|True"}, seen)
                              Assert.Equal("Door 7", App.Configuration.StationName)
-                             Assert.Equal("127.0.0.1", App.Configuration.G120IPAddress)
+                             Assert.Equal("127.0.0.2", App.Configuration.G120IPAddress)
                              Assert.Equal(20, App.Configuration.RescanResetTmr)
                              Assert.Equal("Door 7", s.Form.lblStationName.Text)
                              Assert.Equal(20000, CType(Station.Field(s.Form, "mTagMgr"), NorthernApex.Threading.TagManager).Remove_TimeOut)
@@ -322,7 +322,7 @@ Public Class JobTests
             v.AddDouble(CType(o.Controls.Find("txtAnt" & i & "RFIDPower", True)(0), TextBox), 30, 10, 32, 5, False, False)
             v.AddDouble(CType(o.Controls.Find("txtAnt" & i & "RxSensitivity", True)(0), TextBox), -70, -80, -30, 5, False, False)
         Next
-        v.AddCustomRegEx(o.txtReaderIP, "127.0.0.1", NorthernApex.Windows.Forms.RegExFilters.IPv4, False)
+        v.AddCustomRegEx(o.txtReaderIP, "127.0.0.2", NorthernApex.Windows.Forms.RegExFilters.IPv4, False)
     End Sub
 
     <Fact>

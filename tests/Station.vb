@@ -65,7 +65,7 @@ Public Class Station
     ''' <summary>Waits until the Core, Reader and IO labels all say Connected.</summary>
     Public Sub WaitConnected()
         Expect(Function() Me.Form.lblCoreStatus.Text = "Core => Connected" AndAlso Me.Form.lblReaderStatus.Text = "Reader => Connected" _
-                   AndAlso Me.Form.lblIOStatus.Text = "G120 IO => Connected", "station connected")
+                   AndAlso Me.Form.lblIOStatus.Text = "G120 IO => Connected" AndAlso CBool(Field(Me.Form, "MECC_Core_IsAuthenticated")), "station connected")
     End Sub
 
     ''' <summary>Types a job number and presses Enter in it.</summary>
@@ -88,7 +88,8 @@ Public Class Station
     ''' <summary>Clicks a grid row as a user does.</summary>
     Public Sub ClickRow(handle As Integer)
         Dim grid = Me.Form.gcTags.Controls.OfType(Of DataGridView)().First()
-        Protected_(grid, "OnCellClick", New DataGridViewCellEventArgs(0, handle))
+        Protected_(grid, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, handle, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        Assert.True(Me.Form.btnUnloadTag.Enabled, "Unload Tag enabled by the row click")
     End Sub
 
     Public Function Cell(handle As Integer, field As String) As Object

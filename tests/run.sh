@@ -20,7 +20,7 @@ runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 results=tests/bin/results.xml
 
 set +e
-MONO_IOMAP=all mono "$runner" tests/bin/Debug/net48/DorreLio.ShippingPortal.Tests.dll -noappdomain -parallel none -xml "$results"
+MONO_IOMAP=all mono "$runner" tests/bin/Debug/net48/DorreLio.ShippingPortal.Tests.dll -noshadow -parallel none -xml "$results"
 status=$?
 set -e
 

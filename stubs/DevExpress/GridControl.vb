@@ -102,6 +102,13 @@ Namespace DevExpress.XtraGrid
             mGrid.DataMember = ""
             mGrid.Columns.Clear()
             If mMainView IsNot Nothing Then mMainView.BuildColumns(mGrid)
+            Try
+                ListBindingHelper.GetList(mDataSource, mDataMember)
+            Catch ex As ArgumentException
+                ' Mono cannot resolve a member through a BindingSource over a DataSet (the
+                ' designer's binding); the grid stays unbound until a source it can resolve.
+                Return
+            End Try
             mGrid.DataSource = mDataSource
             mGrid.DataMember = mDataMember
         End Sub
