@@ -223,7 +223,7 @@ Public Class Answers
     Private Sub Tick(sender As Object, e As EventArgs)
         If mSteps.Count = 0 Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f IsNot mBusy AndAlso f.Visible AndAlso mSteps.Peek().Key(f) Then
+            If f IsNot mBusy AndAlso f.Visible AndAlso f.IsHandleCreated AndAlso mSteps.Peek().Key(f) Then
                 Dim act = mSteps.Dequeue().Value
                 If IsBox(f) Then Messages.Add(BoxText(f))
                 mBusy = f
