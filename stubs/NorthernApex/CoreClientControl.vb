@@ -7,6 +7,7 @@ Imports NorthernApex.Net
 Namespace NorthernApex.DorreLio.Core
 
     Public Class CoreClientControl
+        Inherits LineClient
 
         Public Const DEFAULT_PORT As Integer = 5090
         Private Const TIMEOUT_MS As Integer = 2000
@@ -16,60 +17,20 @@ Namespace NorthernApex.DorreLio.Core
         Public Delegate Sub AuthenticationChangedDelegate(sender As Object, e As CoreAuthResponse)
         Public Event AuthenticationChanged As AuthenticationChangedDelegate
 
-        Private ReadOnly mHost As String
-        Private ReadOnly mPort As Integer
         Private ReadOnly mKey As String
-        Private ReadOnly mLock As New Object
-        Private ReadOnly mStopEvent As New ManualResetEvent(False)
-        Private mThread As Thread
-        Private mSock As LineSocket
-        Private mStop As Boolean
-        Private mStarted As Boolean
-        Private mConnected As Boolean
         Private mAuthenticated As Boolean
 
         Public Sub New(endpointName As String, activationKey As String)
-            LineSocket.SplitAddress(endpointName, DEFAULT_PORT, mHost, mPort)
+            MyBase.New(endpointName, DEFAULT_PORT)
             mKey = If(activationKey, "")
         End Sub
 
-        Public ReadOnly Property IsConnected As Boolean
-            Get
-                Return mConnected
-            End Get
-        End Property
-
         ''' <summary>Connected and signed in.</summary>
-        Public ReadOnly Property IsRunning As Boolean
+        Public Overrides ReadOnly Property IsRunning As Boolean
             Get
-                Return mStarted AndAlso mConnected AndAlso mAuthenticated
+                Return MyBase.IsRunning AndAlso mAuthenticated
             End Get
         End Property
-
-        Public Sub Start()
-            If mThread IsNot Nothing AndAlso mThread.IsAlive Then
-                If Not mStop Then Return
-                mThread.Join()
-            End If
-            mStop = False
-            mStopEvent.Reset()
-            mStarted = True
-            mThread = New Thread(AddressOf Run) With {.IsBackground = True, .Name = "CoreClientControl " & mHost & ":" & mPort}
-            mThread.Start()
-        End Sub
-
-        ''' <summary>Stops the control; no events are raised after this.</summary>
-        Public Sub Shutdown()
-            mStarted = False
-            mStop = True
-            mStopEvent.Set()
-        End Sub
-
-        Public Sub ShutdownWithWait(ms As Integer)
-            Shutdown()
-            Dim t As Thread = mThread
-            If t IsNot Nothing AndAlso t IsNot Thread.CurrentThread Then t.Join(Math.Max(ms, 0))
-        End Sub
 
         ''' <summary>The job's items for one assembly suffix; False when not running or on error.</summary>
         Public Function Ship_LoadItem(jobNbr As String, suffix As String, ByRef response As AssetMstrListResponse) As Boolean
@@ -114,7 +75,7 @@ Namespace NorthernApex.DorreLio.Core
         ''' </summary>
         Private Function Exchange(request As String) As List(Of String)
             SyncLock mLock
-                Dim s As LineSocket = mSock
+                Dim s As LineSocket = Link
                 If s Is Nothing Then Return Nothing
                 Try
                     s.SendLine(request)
@@ -131,53 +92,38 @@ Namespace NorthernApex.DorreLio.Core
                     Return lines
                 Catch ex As Exception
                     s.Abort()
-                    mSock = Nothing
+                    Link = Nothing
                     Return Nothing
                 End Try
             End SyncLock
         End Function
 
-        Private Sub Run()
-            Do While Not mStop
-                Dim sock As LineSocket = LineSocket.Connect(mHost, mPort, TIMEOUT_MS)
-                If sock Is Nothing Then
-                    mStopEvent.WaitOne(1000)
-                    Continue Do
-                End If
-                SyncLock mLock
-                    mSock = sock
-                    mConnected = True
-                    mAuthenticated = False
-                End SyncLock
-                RaiseConnection(True)
-                Dim answer As List(Of String) = Exchange("AUTH" & vbTab & Clean(mKey))
-                If answer IsNot Nothing Then
-                    Dim f As String() = answer(0).Split(New Char() {ControlChars.Tab}, 2)
-                    Dim message As String = If(f.Length > 1, f(1), answer(0))
-                    mAuthenticated = f(0) = "AUTHOK"
-                    RaiseAuthentication(New CoreAuthResponse(If(mAuthenticated, ErrorCode.None, ErrorCode.AuthenticationFailed), message))
-                    ' Ping every second to notice a lost server.
-                    Do While Not mStopEvent.WaitOne(1000)
-                        answer = Exchange("PING")
-                        If answer Is Nothing OrElse answer(0) <> "PONG" Then Exit Do
-                    Loop
-                End If
-                SyncLock mLock
-                    mConnected = False
-                    mAuthenticated = False
-                    mSock = Nothing
-                End SyncLock
-                sock.Close()
-                If Not mStop Then
-                    RaiseConnection(False)
-                    RaiseAuthentication(New CoreAuthResponse(ErrorCode.AuthServerNotRunning, "Core server " & mHost & ":" & mPort & " is not reachable."))
-                    mStopEvent.WaitOne(1000)
-                End If
+        ''' <summary>One connection: sign in, then ping every second to notice a lost server.</summary>
+        Friend Overrides Sub Serve(sock As LineSocket)
+            SyncLock mLock
+                mAuthenticated = False
+                Attach(sock)
+            End SyncLock
+            RaiseConnection(True)
+            Dim answer As List(Of String) = Exchange("AUTH" & vbTab & Clean(mKey))
+            If answer Is Nothing Then Return
+            Dim f As String() = answer(0).Split(New Char() {ControlChars.Tab}, 2)
+            Dim message As String = If(f.Length > 1, f(1), answer(0))
+            mAuthenticated = f(0) = "AUTHOK"
+            RaiseAuthentication(New CoreAuthResponse(If(mAuthenticated, ErrorCode.None, ErrorCode.AuthenticationFailed), message))
+            Do While Not WaitForStop(1000)
+                answer = Exchange("PING")
+                If answer Is Nothing OrElse answer(0) <> "PONG" Then Exit Do
             Loop
         End Sub
 
+        Protected Overrides Sub OnDisconnected()
+            RaiseConnection(False)
+            RaiseAuthentication(New CoreAuthResponse(ErrorCode.AuthServerNotRunning, "Core server " & Address & " is not reachable."))
+        End Sub
+
         Private Sub RaiseConnection(connected As Boolean)
-            If mStop Then Return
+            If Stopping Then Return
             Try
                 RaiseEvent ConnectionStatusChanged(Me, connected)
             Catch ex As Exception
@@ -185,7 +131,7 @@ Namespace NorthernApex.DorreLio.Core
         End Sub
 
         Private Sub RaiseAuthentication(e As CoreAuthResponse)
-            If mStop Then Return
+            If Stopping Then Return
             Try
                 RaiseEvent AuthenticationChanged(Me, e)
             Catch ex As Exception

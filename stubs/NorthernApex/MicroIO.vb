@@ -19,10 +19,16 @@ Namespace NorthernApex.MicroIO
     End Class
 
     Public MustInherit Class IOControl
+        Inherits LineClient
+
         Public Delegate Sub ConnectionStatusChangedDelegate(caller As Object, connected As Boolean)
         Public Delegate Sub InputChangedDelegate(caller As Object, inputChange As InputChange)
         Public Event ConnectionStatusChanged As ConnectionStatusChangedDelegate
         Public Event InputChanged As InputChangedDelegate
+
+        Protected Sub New(address As String, port As Integer)
+            MyBase.New(address, port)
+        End Sub
 
         Protected Sub OnConnectionStatusChanged(connected As Boolean)
             Try
@@ -42,56 +48,11 @@ Namespace NorthernApex.MicroIO
     Public Class G120_IO
         Inherits IOControl
 
-        Private ReadOnly mHost As String
-        Private ReadOnly mPort As Integer
-        Private ReadOnly mStopEvent As New ManualResetEvent(False)
-        Private mThread As Thread
-        Private mSock As LineSocket
-        Private mStop As Boolean
-        Private mStarted As Boolean
-        Private mConnected As Boolean
         Private mRegister As Integer
 
         ''' <summary>address is "host" or "host:port"; a port in the address wins over port.</summary>
         Public Sub New(address As String, port As Integer)
-            LineSocket.SplitAddress(address, port, mHost, mPort)
-        End Sub
-
-        Public ReadOnly Property IsConnected As Boolean
-            Get
-                Return mConnected
-            End Get
-        End Property
-
-        Public ReadOnly Property IsRunning As Boolean
-            Get
-                Return mStarted AndAlso mConnected
-            End Get
-        End Property
-
-        Public Sub Start()
-            If mThread IsNot Nothing AndAlso mThread.IsAlive Then
-                If Not mStop Then Return
-                mThread.Join()
-            End If
-            mStop = False
-            mStopEvent.Reset()
-            mStarted = True
-            mThread = New Thread(AddressOf Run) With {.IsBackground = True, .Name = "G120_IO " & mHost & ":" & mPort}
-            mThread.Start()
-        End Sub
-
-        ''' <summary>Stops the control; no events are raised after this.</summary>
-        Public Sub Shutdown()
-            mStarted = False
-            mStop = True
-            mStopEvent.Set()
-        End Sub
-
-        Public Sub ShutdownWithWait(ms As Integer)
-            Shutdown()
-            Dim t As Thread = mThread
-            If t IsNot Nothing AndAlso t IsNot Thread.CurrentThread Then t.Join(Math.Max(ms, 0))
+            MyBase.New(address, port)
         End Sub
 
         Public Sub SetSLRed(isOn As Boolean)
@@ -118,52 +79,28 @@ Namespace NorthernApex.MicroIO
             Send("READY " & If(isOn, "1", "0"))
         End Sub
 
-        ''' <summary>Written at once on the caller's thread when connected; dropped when not.</summary>
-        Private Sub Send(line As String)
-            Dim s As LineSocket = mSock
-            If s Is Nothing OrElse Not mConnected Then Return
-            Try
-                s.SendLine(line)
-            Catch ex As Exception
-                s.Abort()
-            End Try
+        ''' <summary>One connection: read the input register, then its changes.</summary>
+        Friend Overrides Sub Serve(sock As LineSocket)
+            Dim hello As String = sock.ReadLine(2000)
+            If hello Is Nothing OrElse Not hello.StartsWith("INPUTS ") Then Throw New IOException("no input register from the device")
+            mRegister = Integer.Parse(hello.Substring(7).Trim())
+            Attach(sock)
+            If Not Stopping Then OnConnectionStatusChanged(True)
+            If Not Stopping Then OnInputChanged(New InputChange(255, 255, mRegister))
+            Do While Not Stopping
+                Dim line As String = sock.ReadLine(200)
+                If line Is Nothing OrElse Not line.StartsWith("INPUT ") Then Continue Do
+                Dim f As String() = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                Dim index, state As Integer
+                If f.Length < 3 OrElse Not Integer.TryParse(f(1), index) OrElse Not Integer.TryParse(f(2), state) Then Continue Do
+                If index < 0 OrElse index > 31 Then Continue Do
+                If state <> 0 Then mRegister = mRegister Or (1 << index) Else mRegister = mRegister And Not (1 << index)
+                If Not Stopping Then OnInputChanged(New InputChange(CByte(index), CByte(If(state <> 0, 1, 0)), mRegister))
+            Loop
         End Sub
 
-        Private Sub Run()
-            Do While Not mStop
-                Dim sock As LineSocket = LineSocket.Connect(mHost, mPort, 2000)
-                If sock Is Nothing Then
-                    mStopEvent.WaitOne(1000)
-                    Continue Do
-                End If
-                Try
-                    Dim hello As String = sock.ReadLine(2000)
-                    If hello Is Nothing OrElse Not hello.StartsWith("INPUTS ") Then Throw New IOException("no input register from the device")
-                    mRegister = Integer.Parse(hello.Substring(7).Trim())
-                    mSock = sock
-                    mConnected = True
-                    If Not mStop Then OnConnectionStatusChanged(True)
-                    If Not mStop Then OnInputChanged(New InputChange(255, 255, mRegister))
-                    Do While Not mStop
-                        Dim line As String = sock.ReadLine(200)
-                        If line Is Nothing OrElse Not line.StartsWith("INPUT ") Then Continue Do
-                        Dim f As String() = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-                        Dim index, state As Integer
-                        If f.Length < 3 OrElse Not Integer.TryParse(f(1), index) OrElse Not Integer.TryParse(f(2), state) Then Continue Do
-                        If index < 0 OrElse index > 31 Then Continue Do
-                        If state <> 0 Then mRegister = mRegister Or (1 << index) Else mRegister = mRegister And Not (1 << index)
-                        If Not mStop Then OnInputChanged(New InputChange(CByte(index), CByte(If(state <> 0, 1, 0)), mRegister))
-                    Loop
-                Catch ex As Exception
-                    ' Lost, refused or garbled: drop the connection and retry.
-                End Try
-                Dim wasConnected As Boolean = mConnected
-                mConnected = False
-                mSock = Nothing
-                sock.Close()
-                If wasConnected AndAlso Not mStop Then OnConnectionStatusChanged(False)
-                If Not mStop Then mStopEvent.WaitOne(1000)
-            Loop
+        Protected Overrides Sub OnDisconnected()
+            OnConnectionStatusChanged(False)
         End Sub
 
     End Class
