@@ -169,8 +169,8 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Cleanup runs after the FormClosing event even if a handler set e.Cancel. The order is
-    ''' window state saved, stack light off, then server, TagManager, and reader. The server and reader shutdowns
-    ''' each block the UI thread for at least 2.5 s.
+    ''' window state saved, stack light off, then server, TagManager, and reader. The server and
+    ''' reader shutdowns each block the UI thread for at least 2.5 s.
     ''' </summary>
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         MyBase.OnFormClosing(e)
