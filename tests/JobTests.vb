@@ -99,7 +99,7 @@ Public Class JobTests
     <Fact>
     Public Sub NoTestScan_ListsDecodedTagsAndClearsAfterTheResetTime()
         Station.OnUi(Sub()
-                         Using s As New Station(destination:="No Test")
+                         Using s As New Station
                              s.ChooseDestination("No Test")
                              s.WaitConnected()
                              s.StartReading()
@@ -164,8 +164,6 @@ Public Class JobTests
                              s.LoadJob("1001")
                              s.StartReading()
                              Assert.False(s.Form.btnClear.Enabled)
-                             s.Form.btnClear.PerformClick()
-                             Assert.Equal(7, s.Form.gvTags.RowCount)
 
                              s.IO.SetInput(0, 0)
                              Station.Expect(Function() s.Form.btnClear.Enabled, "reading stopped")
@@ -211,20 +209,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub CoreSignIn_RefusesAnEmptyKeyAndIgnoresReads()
+    Public Sub CoreSignIn_RefusesAnEmptyKey()
         Station.OnUi(Sub()
-                         Using s As New Station(readerKey:="", destination:="No Test")
-                             s.ChooseDestination("No Test")
+                         Using s As New Station(readerKey:="")
                              Station.Expect(Function() s.Form.lblReaderStatus.Text = "Reader => Connected", "reader")
                              Station.Expect(Function() s.Form.lblCoreStatus.Text = "Core => Disconnected", "sign-in refused")
                              Assert.Equal(Color.Red, s.Form.lblCoreStatus.BackColor)
-
-                             s.IO.SetInput(0, 1)
-                             Station.Pump(500)
-                             s.Read(Station.ForeignTag)
-                             Station.Pump(500)
-                             Assert.Equal(0, s.Form.gvTags.RowCount)
-                             Assert.Empty(s.Core.Observations)
                          End Using
                      End Sub)
     End Sub

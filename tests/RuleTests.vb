@@ -22,10 +22,14 @@ Public Class RuleTests
     <Fact>
     Public Sub InputRegister_ReplaysAnOpenDoorOnConnect()
         Station.OnUi(Sub()
-                         Using s As New Station(destination:="No Test", startReader:=False)
+                         Using s As New Station
                              s.ChooseDestination("No Test")
+                             s.WaitConnected()
+                             ' The door opens while the IO link is down, so only the register sent on connect tells of it.
+                             s.IO.Stop()
+                             Station.Expect(Function() s.Form.lblIOStatus.Text = "G120 IO => Disconnected", "IO link dropped")
                              s.IO.SetInput(0, 1)
-                             s.Reader.Start()
+                             s.IO.Start()
                              Station.Expect(Function() s.Reader.Reading, "reading from the replayed register")
                          End Using
                      End Sub)
@@ -50,7 +54,7 @@ Public Class RuleTests
     <Fact>
     Public Sub DecodedTags_NameTheirTypeAndAddThe32nds()
         Station.OnUi(Sub()
-                         Using s As New Station(destination:="No Test")
+                         Using s As New Station
                              s.ChooseDestination("No Test")
                              s.WaitConnected()
                              s.StartReading()

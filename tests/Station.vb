@@ -21,7 +21,7 @@ Public Class Station
     Public ReadOnly Core As New CoreServerStandIn(0, IO_Path("SampleJobs.txt"))
     Public Form As FrmMain
 
-    Public Sub New(Optional readerKey As String = "TEST-KEY", Optional startReader As Boolean = True, Optional destination As String = "Unloading")
+    Public Sub New(Optional readerKey As String = "TEST-KEY", Optional startReader As Boolean = True)
         Me.IO.Quiet = True
         Me.Core.Quiet = True
         Me.IO.Start()
@@ -38,7 +38,6 @@ Public Class Station
         c.Ant1Enabled = True
         c.Ant1RxSens_dBm = -70
         c.Assembly_Suffixes = "A3, A11, A15"
-        c.Destination = destination
         c.RescanResetTmr = 10
         c.RFID_ScanTime_Sec = 3
         c.RFID_DisableReadDelay = 0.3

@@ -58,29 +58,21 @@ Namespace DevExpress.XtraGrid.Views.Base
     Public Delegate Sub CustomColumnDataEventHandler(sender As Object, e As CustomColumnDataEventArgs)
 
     ''' <summary>
-    ''' Asks for (IsGetData) or hands over (IsSetData) the value of an unbound column in the row
-    ''' at ListSourceRowIndex of the bound list.
+    ''' Asks for or hands over the value of an unbound column in the row at ListSourceRowIndex of
+    ''' the bound list.
     ''' </summary>
     Public Class CustomColumnDataEventArgs
         Inherits EventArgs
 
-        Public Sub New(column As DevExpress.XtraGrid.Columns.GridColumn, listSourceRowIndex As Integer, value As Object, isGetData As Boolean)
+        Public Sub New(column As DevExpress.XtraGrid.Columns.GridColumn, listSourceRowIndex As Integer, value As Object)
             Me.Column = column
             Me.ListSourceRowIndex = listSourceRowIndex
             Me.Value = value
-            Me.IsGetData = isGetData
         End Sub
 
         Public ReadOnly Property Column As DevExpress.XtraGrid.Columns.GridColumn
         Public ReadOnly Property ListSourceRowIndex As Integer
-        Public ReadOnly Property IsGetData As Boolean
         Public Property Value As Object
-
-        Public ReadOnly Property IsSetData As Boolean
-            Get
-                Return Not Me.IsGetData
-            End Get
-        End Property
     End Class
 
 End Namespace

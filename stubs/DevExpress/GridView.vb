@@ -85,7 +85,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Public Function GetRowCellValue(rowHandle As Integer, column As GridColumn) As Object
             If column Is Nothing Then Return Nothing
-            If column.IsUnbound Then Return RaiseUnboundData(column, rowHandle, Nothing, True)
+            If column.IsUnbound Then Return RaiseUnboundData(column, rowHandle, Nothing)
             Return ReadField(GetRow(rowHandle), column.FieldName)
         End Function
 
@@ -102,7 +102,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Sub SetRowCellValue(rowHandle As Integer, column As GridColumn, value As Object)
             If column Is Nothing Then Return
             If column.IsUnbound Then
-                RaiseUnboundData(column, rowHandle, value, False)
+                RaiseUnboundData(column, rowHandle, value)
                 RefreshRow(rowHandle)
             Else
                 WriteField(GetRow(rowHandle), column.FieldName, value)
@@ -158,8 +158,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         ''' Raises CustomUnboundColumnData. An exception from the handler (e.g. a row it has no
         ''' entry for yet) is swallowed and gives Nothing.
         ''' </summary>
-        Private Function RaiseUnboundData(column As GridColumn, rowHandle As Integer, value As Object, isGetData As Boolean) As Object
-            Dim e As New CustomColumnDataEventArgs(column, rowHandle, value, isGetData)
+        Private Function RaiseUnboundData(column As GridColumn, rowHandle As Integer, value As Object) As Object
+            Dim e As New CustomColumnDataEventArgs(column, rowHandle, value)
             Try
                 RaiseEvent CustomUnboundColumnData(Me, e)
             Catch ex As Exception
@@ -205,7 +205,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
             Dim column As GridColumn = TryCast(Me.Grid.Columns(e.ColumnIndex).Tag, GridColumn)
             If column IsNot Nothing AndAlso column.IsUnbound Then
-                e.Value = RaiseUnboundData(column, e.RowIndex, Nothing, True)
+                e.Value = RaiseUnboundData(column, e.RowIndex, Nothing)
                 ' Mono paints an error image for an empty image cell, so a blank image stands in.
                 If e.Value Is Nothing AndAlso TypeOf Me.Grid.Columns(e.ColumnIndex) Is DataGridViewImageColumn Then e.Value = NoImage
             End If

@@ -10,18 +10,13 @@ Namespace NorthernApex.DorreLio.Logic
 
     Public NotInheritable Class CodeProtect
 
-        ' The direction of the check in progress, between Start and Reset.
-        Private Shared mCurrent As Key?
-
         Private Sub New()
         End Sub
 
         Public Shared Sub Start(k As Key)
-            mCurrent = k
         End Sub
 
         Public Shared Sub Reset()
-            mCurrent = Nothing
         End Sub
 
         ''' <summary>Always False: no licence is available to this stand-in.</summary>

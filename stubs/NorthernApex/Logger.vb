@@ -91,17 +91,7 @@ Namespace NorthernApex.Logger
             Next
 
             Dim sb As New StringBuilder()
-            If used.Count > 0 Then
-                Try
-                    sb.Append(String.Format(text, args))
-                Catch ex As FormatException
-                    ' A placeholder past the end of args: keep the text and append every arg.
-                    sb.Append(text)
-                    used.Clear()
-                End Try
-            Else
-                sb.Append(text)
-            End If
+            sb.Append(If(used.Count > 0, String.Format(text, args), text))
 
             For i As Integer = 0 To args.Length - 1
                 If Not used.Contains(i) AndAlso args(i) IsNot Nothing Then
@@ -163,29 +153,14 @@ Namespace NorthernApex.Logger
         Inherits LoggerBase
 
         Private ReadOnly mSource As String
-        Private ReadOnly mLogName As String
-        Private mSourceChecked As Boolean
 
         Public Sub New(level As LogLevel, source As String, logName As String)
             MyBase.New(level)
             mSource = source
-            mLogName = logName
         End Sub
 
         Public Overrides Sub Write(level As LogLevel, message As String)
             Try
-                SyncLock Me
-                    If Not mSourceChecked Then
-                        mSourceChecked = True
-                        If Not EventLog.SourceExists(mSource) Then EventLog.CreateEventSource(mSource, mLogName)
-                    End If
-                End SyncLock
-            Catch
-                ' Creating a source needs rights the program may not have; writing may still work.
-            End Try
-            Try
-                ' An event log entry holds at most 31839 characters.
-                If message IsNot Nothing AndAlso message.Length > 31000 Then message = message.Substring(0, 31000)
                 EventLog.WriteEntry(mSource, message, If(level = LogLevel.Error, EventLogEntryType.Error, EventLogEntryType.Information))
             Catch
                 ' Mono's default event log may be a no-op or throw.

@@ -66,12 +66,6 @@ Public Class CoreServerStandIn
         Log(mItems.Count & " job items read from " & dataFile)
     End Sub
 
-    Public ReadOnly Property ItemCount As Integer
-        Get
-            Return mItems.Count
-        End Get
-    End Property
-
     ''' <summary>A copy of the observations recorded, oldest first.</summary>
     Public ReadOnly Property Observations As List(Of CoreObservation)
         Get

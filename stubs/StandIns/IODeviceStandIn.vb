@@ -20,17 +20,6 @@ Public Class IODeviceStandIn
         MyBase.New("io", port)
     End Sub
 
-    ''' <summary>Inputs 0-9 as bits (bit 0 = input 0).</summary>
-    Public ReadOnly Property InputRegister As Integer
-        Get
-            Return mRegister
-        End Get
-    End Property
-
-    Public Function GetInput(index As Integer) As Integer
-        Return (mRegister >> index) And 1
-    End Function
-
     ''' <summary>Sets input index (0-9) to state (0 or 1, any non-zero is 1) and tells every client.</summary>
     Public Sub SetInput(index As Integer, state As Integer)
         If index < 0 OrElse index > 9 Then Throw New ArgumentException("inputs are 0 to 9")

@@ -61,12 +61,6 @@ Public MustInherit Class LineServer
     ''' <summary>No console output when True.</summary>
     Public Property Quiet As Boolean
 
-    Public ReadOnly Property IsListening As Boolean
-        Get
-            Return mListener IsNot Nothing
-        End Get
-    End Property
-
     Public ReadOnly Property ClientCount As Integer
         Get
             SyncLock SyncRoot
@@ -83,12 +77,6 @@ Public MustInherit Class LineServer
             End SyncLock
         End Get
     End Property
-
-    Public Sub ClearReceived()
-        SyncLock mReceived
-            mReceived.Clear()
-        End SyncLock
-    End Sub
 
     ''' <summary>Listens on 127.0.0.1; after a Stop, again on the same port.</summary>
     Public Sub Start()
@@ -119,7 +107,6 @@ Public MustInherit Class LineServer
         listener.Stop()
         For Each c As Connection In clients
             c.Close()
-            OnDisconnected(c)
         Next
         Log("stopped")
     End Sub
@@ -148,9 +135,6 @@ Public MustInherit Class LineServer
 
     ''' <summary>Handles one line from a client, on that client's thread.</summary>
     Protected MustOverride Sub OnLine(c As Connection, line As String)
-
-    Protected Overridable Sub OnDisconnected(c As Connection)
-    End Sub
 
     Private Sub AcceptLoop(listener As TcpListener)
         Do
@@ -200,7 +184,6 @@ Public MustInherit Class LineServer
         If listed Then
             c.Close()
             Log("client " & c.Name & " disconnected")
-            OnDisconnected(c)
         End If
     End Sub
 

@@ -14,7 +14,6 @@ Module Program
         Console.WriteLine("  tag <epc> [tid] [antenna] [rssi]     the reader sees a tag (defaults: TID E28011000000000000000000, antenna 1, rssi -50)")
         Console.WriteLine("      e.g. tag D701000003E900644103000118080C00   (job 1001, 100A3, component 1)")
         Console.WriteLine("           tag {0}   (job 2001: an unexpected scan)", FOREIGN_TAG)
-        Console.WriteLine("  status                               clients, reading, inputs, antennas, observations")
         Console.WriteLine("  help, quit | exit")
     End Sub
 
@@ -73,14 +72,6 @@ Module Program
                         If f.Length < 2 Then Throw New FormatException("usage: tag <epc> [tid] [antenna] [rssi]")
                         reader.ReadTag(f(1), If(f.Length > 2, f(2), "E28011000000000000000000"),
                                        If(f.Length > 3, Integer.Parse(f(3)), 1), If(f.Length > 4, Integer.Parse(f(4)), -50))
-                    Case "status"
-                        Console.WriteLine("reader: {0} client(s), reading {1}, mode '{2}'", reader.ClientCount, reader.Reading, reader.Mode)
-                        For Each a As ReaderStandIn.AntennaSetting In reader.Antennas
-                            Console.WriteLine("  " & a.ToString())
-                        Next
-                        Console.WriteLine("io: {0} client(s), inputs 0-9 = {1}", io.ClientCount,
-                                          String.Join(" ", Enumerable.Range(0, 10).Select(Function(i) io.GetInput(i).ToString())))
-                        Console.WriteLine("core: {0} client(s), {1} job item(s), {2} observation(s)", core.ClientCount, core.ItemCount, core.Observations.Count)
                     Case Else
                         Console.WriteLine("unknown command; type help")
                 End Select

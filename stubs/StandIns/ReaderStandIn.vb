@@ -12,7 +12,7 @@
 '                     ANT <port> <1|0> <tx power dBm> <rx sensitivity dBm>
 '                     START | STOP                            reading on / off for this client
 '                     PING
-' Mode and antennas belong to the reader (the last client to set them wins); reading is per client.
+' The mode is printed; antennas belong to the reader (the last client to set them wins); reading is per client.
 ' A read goes out when its antenna is enabled and its rssi is at least that antenna's rx sensitivity.
 Imports System.Globalization
 
@@ -33,7 +33,6 @@ Public Class ReaderStandIn
 
     Private ReadOnly mKey As String
     Private ReadOnly mAntennas As New SortedDictionary(Of Integer, AntennaSetting)
-    Private mMode As String = ""
 
     Public Sub New(port As Integer, activationKey As String)
         MyBase.New("reader", port)
@@ -46,26 +45,10 @@ Public Class ReaderStandIn
         End Get
     End Property
 
-    ''' <summary>The last MODE set: "reader mode session search mode", or "" before any.</summary>
-    Public ReadOnly Property Mode As String
-        Get
-            Return mMode
-        End Get
-    End Property
-
     ''' <summary>True while any client has reading enabled.</summary>
     Public ReadOnly Property Reading As Boolean
         Get
             Return Clients().Any(Function(c) c.Reading)
-        End Get
-    End Property
-
-    ''' <summary>A copy of the antenna settings received, by port.</summary>
-    Public ReadOnly Property Antennas As List(Of AntennaSetting)
-        Get
-            SyncLock mAntennas
-                Return mAntennas.Values.Select(Function(a) New AntennaSetting With {.Port = a.Port, .Enabled = a.Enabled, .TxPower = a.TxPower, .RxSensitivity = a.RxSensitivity}).ToList()
-            End SyncLock
         End Get
     End Property
 
@@ -115,8 +98,7 @@ Public Class ReaderStandIn
             Case "PING"
                 c.Send("PONG")
             Case "MODE"
-                mMode = String.Join(" ", f.Skip(1))
-                Log("mode " & mMode)
+                Log("mode " & String.Join(" ", f.Skip(1)))
             Case "ANTCLEAR"
                 SyncLock mAntennas
                     mAntennas.Clear()
