@@ -436,8 +436,8 @@ Partial Public Class FrmMain
                 Dim ResourceCode As String = App.Configuration.InstalledResourceCode
                 Dim isValid As Boolean
                 Dim isCancelled As Boolean = False
-                ' On a wrong password or a cancel, CheckPasswordEntry has already started a
-                ' reader control before this returns.
+                ' On a wrong password or a cancel, CheckPasswordEntry has already replaced the
+                ' reader control with a new one before this returns.
                 isValid = CheckPasswordEntry(ResourceCode, isCancelled)
                 If Not isValid Then Return
 
@@ -836,11 +836,13 @@ Partial Public Class FrmMain
                         Result = True
                     Else
                         MessageBox.Show("Invalid Password", "Invalid Password", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Create_RFID_Control_Unload()
                         Create_RFID_Control()
 
                     End If
                 Else
                     Cancelled = True
+                    Create_RFID_Control_Unload()
                     Create_RFID_Control()
                 End If
             End Using
@@ -989,6 +991,7 @@ Partial Public Class FrmMain
 
         Catch ex As Exception
             AppLogger.LogMsg(LogLevel.Error, "Exception occured within  HandleJobNumberSubmission.", ex)
+            _txtSubmitExecuting = False
 
         End Try
     End Sub

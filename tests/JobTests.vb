@@ -227,6 +227,7 @@ Public Class JobTests
                              Dim isPassword As Func(Of Form, Boolean) = Function(f) TypeOf f Is FrmEnterPassword
                              Dim isOptions As Func(Of Form, Boolean) = Function(f) TypeOf f Is FrmOptions
 
+                             Dim reader = Station.Field(s.Form, "mRFIDCtrl")
                              Using a = New Answers().When_(isPassword, Sub(f) Enter(f, "wrong")).Box()
                                  s.Form.mnuOptions.PerformClick()
                                  Assert.Equal("Invalid Password", a.Messages.Single())
@@ -235,6 +236,8 @@ Public Class JobTests
                                  s.Form.mnuOptions.PerformClick()
                                  Assert.True(a.Done)
                              End Using
+                             ' Each refusal restarts the reader control in place of the running one, not beside it.
+                             Station.Expect(Function() Station.Field(s.Form, "mRFIDCtrl") IsNot reader AndAlso Station.Field(s.Form, "mRFIDCtrl").IsConnected AndAlso s.Reader.ClientCount = 1, "one reader connection")
 
                              ' The licence refuses: no stored value is loaded, OK stays open, Cancel saves nothing.
                              Dim seen As New List(Of String)
@@ -272,7 +275,7 @@ Public Class JobTests
                                      seen.Add(o.tbcPanels.SelectedTab.Name)
                                      o.txtStationName.Text = "Door 7"
                                      o.btnOK.PerformClick()
-                                     seen.Add(o.tbcPanels.SelectedTab.Name & "|" & (o.ActiveControl Is o.txtIOIP))
+                                     seen.Add(o.tbcPanels.SelectedTab.Name & "|" & (o.ActiveControl Is o.txtIOIP) & "|" & o.lblOptionName.Text)
                                      o.txtIOIP.Text = "127.0.0.2"
                                      o.txtRescanResetTimer.Text = "20"
                                      o.btnOK.PerformClick()
@@ -280,7 +283,7 @@ Public Class JobTests
                                  s.Form.mnuOptions.PerformClick()
                                  Assert.Equal({"Station Name is empty or invalid.", "G120 IOIP addres invalid"}, a.Messages)
                              End Using
-                             Assert.Equal({"tabGeneral", "tabIO|True"}, seen)
+                             Assert.Equal({"tabGeneral", "tabIO|True|IO Devices Configuration"}, seen)
                              Assert.Equal("Door 7", App.Configuration.StationName)
                              Assert.Equal("127.0.0.2", App.Configuration.G120IPAddress)
                              Assert.Equal(20, App.Configuration.RescanResetTmr)

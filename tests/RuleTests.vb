@@ -8,6 +8,9 @@ Public Class RuleTests
         Station.OnUi(Sub()
                          Using s As New Station
                              s.WaitConnected()
+                             ' Two spaces give an empty suffix, which lists the A3 items again: that load fails, the next still runs.
+                             App.Configuration.Assembly_Suffixes = "A3  A11"
+                             s.LoadJob("1001")
                              App.Configuration.Assembly_Suffixes = "A3 A11"
                              s.LoadJob("1001")
                              Assert.Equal(5, s.Form.gvTags.RowCount)
