@@ -109,7 +109,7 @@ Partial Public Class FrmMain
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 
         If App.Configuration.VerboseLoggingEnabled Then
-            AppLogger.Add(New FileLogger(LogLevel.Debug))
+            AppLogger.Add(New FileLogger(LogLevel.Trace))
         Else
             AppLogger.Add(New FileLogger(LogLevel.Information))
         End If
@@ -180,7 +180,7 @@ Partial Public Class FrmMain
         Create_G120_IO_Unload()
         Disconnect_MECC_Core_Control()
 
-        mTagMgr.Shutdown()
+        If Not mTagMgr Is Nothing Then mTagMgr.Shutdown()
         mTagMgr = Nothing
 
         Create_RFID_Control_Unload()
@@ -249,7 +249,7 @@ Partial Public Class FrmMain
         Me.lblTagCount.Text = String.Format(Me.lblTagCount.Tag.ToString, 0)
         Me.btnUnloadTag.Enabled = False
         Me.tagObsStatusList.Clear()
-        mTagMgr.Clear()
+        If Not mTagMgr Is Nothing Then mTagMgr.Clear()
         Me.ds.TagData.Clear()
         Me.ds.TagData.AcceptChanges()
 
@@ -324,7 +324,7 @@ Partial Public Class FrmMain
                         End If
                     Next
 
-                    Me.DsTagData.TagData.AcceptChanges()
+                    Me.ds.TagData.AcceptChanges()
                 End If
 
                 Me.CalculateTotals()
@@ -382,7 +382,7 @@ Partial Public Class FrmMain
 
         Me.btnUnloadTag.Enabled = False
         Me.tagObsStatusList.Clear()
-        mTagMgr.Clear()
+        If Not mTagMgr Is Nothing Then mTagMgr.Clear()
         Me.ds.TagData.Clear()
         Me.ds.TagData.AcceptChanges()
 
@@ -505,8 +505,10 @@ Partial Public Class FrmMain
                     ' antennas are applied by a later connection or authentication event.
                     Create_RFID_AntennaSettings()
 
-                    mTagMgr.Remove_TimeOut = App.Configuration.RescanResetTmr * 1000
-                    mTagMgr.Dup_Report_Time = App.Configuration.RFID_ScanTime_Sec * 1000
+                    If Not mTagMgr Is Nothing Then
+                        mTagMgr.Remove_TimeOut = App.Configuration.RescanResetTmr * 1000
+                        mTagMgr.Dup_Report_Time = App.Configuration.RFID_ScanTime_Sec * 1000
+                    End If
 
                     ' Reading resumes without a new input change when input 0 is already
                     ' active and both controls are running.
@@ -588,7 +590,7 @@ Partial Public Class FrmMain
             Me.ds.TagData.Clear()
             Me.ds.TagData.AcceptChanges()
             Me.tagObsStatusList.Clear()
-            mTagMgr.Clear()
+            If Not mTagMgr Is Nothing Then mTagMgr.Clear()
             Me.lblTagCount.Text = String.Format(Me.lblTagCount.Tag.ToString, 0)
         End If
     End Sub

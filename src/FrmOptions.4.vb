@@ -90,6 +90,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtRescanResetTimer.Select()
             Return False
         End If
@@ -103,6 +104,7 @@ Partial Public Class FrmOptions
                 MessageBoxIcon.Error,
                 MessageBoxDefaultButton.Button1
             )
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtDupTagReportTimer.Select()
             Return False
         End If
