@@ -5,26 +5,23 @@ Imports NorthernApex.Windows.Forms
 Partial Public Class FrmOptions
     Inherits System.Windows.Forms.Form
 
-    Private pCurrentPanel As TabPage
-    Private pValidator As FormValidator
-
 #Region "Form Methods And Events"
     ''' <summary>
     ''' Loads every field from App.Configuration. Everything inside runs only when HasAccess returns
-    ''' true. Otherwise no text box is registered with pValidator and no check box is set.
+    ''' true. Otherwise no text box is registered with mValidator and no check box is set.
     ''' </summary>
     Private Sub OptUtility_Config()
         CodeProtect.Start(Key.ENCRYPT)
         If CodeProtect.HasAccess(App.Product.KeyCode, App.EncryptionKey) Then
-            pValidator.AddNotBlank(txtCoreEndpointName, App.Configuration.CoreEndPointName)
-            pValidator.AddNotBlank(txtStationName, App.Configuration.StationName)
-            pValidator.AddCustomRegEx(txtIOIP, App.Configuration.G120IPAddress, RegExFilters.IPv4, False)
-            pValidator.AddInteger(txtRescanResetTimer, App.Configuration.RescanResetTmr, 1, 99999, False, False)
-            pValidator.AddInteger(txtDupTagReportTimer, App.Configuration.RFID_ScanTime_Sec, 1, 99999, False, False)
-            pValidator.AddCustomRegEx(txtAssemblySuffixes, App.Configuration.Assembly_Suffixes, RegExFilters.Filters4, False)
+            mValidator.AddNotBlank(txtCoreEndpointName, App.Configuration.CoreEndPointName)
+            mValidator.AddNotBlank(txtStationName, App.Configuration.StationName)
+            mValidator.AddCustomRegEx(txtIOIP, App.Configuration.G120IPAddress, RegExFilters.IPv4, False)
+            mValidator.AddInteger(txtRescanResetTimer, App.Configuration.RescanResetTmr, 1, 99999, False, False)
+            mValidator.AddInteger(txtDupTagReportTimer, App.Configuration.RFID_ScanTime_Sec, 1, 99999, False, False)
+            mValidator.AddCustomRegEx(txtAssemblySuffixes, App.Configuration.Assembly_Suffixes, RegExFilters.Filters4, False)
             ' The disable delay may be 0, while the count reset timer below must be at least 1.
-            pValidator.AddDouble(txtDisableReadTmr, App.Configuration.RFID_DisableReadDelay, 0, 60, 4, False, False)
-            pValidator.AddDouble(txtTagCountResetTimer, App.Configuration.Time_Reset_Count, 1, 3600, 4, False, False)
+            mValidator.AddDouble(txtDisableReadTmr, App.Configuration.RFID_DisableReadDelay, 0, 60, 4, False, False)
+            mValidator.AddDouble(txtTagCountResetTimer, App.Configuration.Time_Reset_Count, 1, 3600, 4, False, False)
 
             chkStackLight.Checked = App.Configuration.UserG120
             ' Setting Checked raises cbEnableVerboseLogging_CheckedChanged when the value changes,
@@ -32,24 +29,24 @@ Partial Public Class FrmOptions
             cbEnableVerboseLogging.Checked = App.Configuration.VerboseLoggingEnabled
             chkMsgToggle.Checked = App.Configuration.MsgToggle
 
-            pValidator.AddDouble(txtAnt1RFIDPower, App.Configuration.Ant1TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt2RFIDPower, App.Configuration.Ant2TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt3RFIDPower, App.Configuration.Ant3TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt4RFIDPower, App.Configuration.Ant4TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt5RFIDPower, App.Configuration.Ant5TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt6RFIDPower, App.Configuration.Ant6TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt7RFIDPower, App.Configuration.Ant7TxPower_dBm, 10, 32, 5, False, False)
-            pValidator.AddDouble(txtAnt8RFIDPower, App.Configuration.Ant8TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt1RFIDPower, App.Configuration.Ant1TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt2RFIDPower, App.Configuration.Ant2TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt3RFIDPower, App.Configuration.Ant3TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt4RFIDPower, App.Configuration.Ant4TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt5RFIDPower, App.Configuration.Ant5TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt6RFIDPower, App.Configuration.Ant6TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt7RFIDPower, App.Configuration.Ant7TxPower_dBm, 10, 32, 5, False, False)
+            mValidator.AddDouble(txtAnt8RFIDPower, App.Configuration.Ant8TxPower_dBm, 10, 32, 5, False, False)
 
             ' Sensitivity is negative, so the range runs from -80 up to -30.
-            pValidator.AddDouble(txtAnt1RxSensitivity, App.Configuration.Ant1RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt2RxSensitivity, App.Configuration.Ant2RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt3RxSensitivity, App.Configuration.Ant3RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt4RxSensitivity, App.Configuration.Ant4RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt5RxSensitivity, App.Configuration.Ant5RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt6RxSensitivity, App.Configuration.Ant6RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt7RxSensitivity, App.Configuration.Ant7RxSens_dBm, -80, -30, 5, False, False)
-            pValidator.AddDouble(txtAnt8RxSensitivity, App.Configuration.Ant8RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt1RxSensitivity, App.Configuration.Ant1RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt2RxSensitivity, App.Configuration.Ant2RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt3RxSensitivity, App.Configuration.Ant3RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt4RxSensitivity, App.Configuration.Ant4RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt5RxSensitivity, App.Configuration.Ant5RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt6RxSensitivity, App.Configuration.Ant6RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt7RxSensitivity, App.Configuration.Ant7RxSens_dBm, -80, -30, 5, False, False)
+            mValidator.AddDouble(txtAnt8RxSensitivity, App.Configuration.Ant8RxSens_dBm, -80, -30, 5, False, False)
 
             ' Enable flags bypass the validator because a check box needs no range check.
             cbEnableAnt1.Checked = App.Configuration.Ant1Enabled
@@ -60,7 +57,7 @@ Partial Public Class FrmOptions
             cbEnableAnt6.Checked = App.Configuration.Ant6Enabled
             cbEnableAnt7.Checked = App.Configuration.Ant7Enabled
             cbEnableAnt8.Checked = App.Configuration.Ant8Enabled
-            pValidator.AddCustomRegEx(txtReaderIP, App.Configuration.Impinj_Reader_Address, RegExFilters.IPv4, False)
+            mValidator.AddCustomRegEx(txtReaderIP, App.Configuration.Impinj_Reader_Address, RegExFilters.IPv4, False)
 
         End If
         ' Runs whether or not access was granted, ending the Start call above.
@@ -137,9 +134,9 @@ Partial Public Class FrmOptions
     Private Sub OptSetPanel(c As TabPage, e As Button)
         If c IsNot Nothing Then
             ' Reselecting the current page does nothing, so the title label is left as is.
-            If Not c.Equals(pCurrentPanel) Then
+            If Not c.Equals(mCurrentTabPage) Then
                 tbcPanels.SelectedTab = c
-                pCurrentPanel = c
+                mCurrentTabPage = c
                 'Then get the proper button item with the information to set the colors.
                 If e Is Nothing Then
                     ' Called from the validator without a button, so the linked menu button is

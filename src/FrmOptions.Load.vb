@@ -54,17 +54,17 @@ Partial Public Class FrmOptions
 
         ' Cleared on every load, so a reopened form starts with no current page before the general
         ' panel is selected.
-        pCurrentPanel = Nothing
+        mCurrentTabPage = Nothing
 
         MenuTableLayoutPanelHighlight(btnGeneral)
 
         OptSetPanel(btnGeneral)
 
         'Setting up the form validator
-        pValidator = New FormValidator
+        mValidator = New FormValidator
         ' A new validator is built on each load, so this handler is attached once to that instance
         ' rather than stacked on an old one.
-        AddHandler pValidator.MovingFocusToControl, AddressOf MValidator_MovingFocusToControl
+        AddHandler mValidator.MovingFocusToControl, AddressOf MValidator_MovingFocusToControl
 
         ' Called last, after the validator and its handler exist.
         OptUtility_Config()

@@ -391,7 +391,7 @@ Partial Public Class FrmOptions
     ''' fails.
     ''' </summary>
     Private Function IsControlValid(c As Control) As Boolean
-        Return pValidator.IsValid(c)
+        Return mValidator.IsValid(c)
     End Function
 
     ''' <summary>

@@ -95,17 +95,4 @@ Partial Public Class FrmOptions
     Friend WithEvents lblAntenna7 As Label
     Friend WithEvents txtAnt7RFIDPower As TextBox
 
-    ''' <summary>
-    ''' Unlike the ReadOnly fields below it, this field can be reassigned after construction.
-    ''' </summary>
-    Private _hiddenTabPage As TabPage
-    ''' <summary>
-    ''' ReadOnly fields can be assigned only in a constructor or an initializer, and they keep that
-    ''' value for the form's lifetime.
-    ''' </summary>
-    Private ReadOnly _llrpControl As LLRPControl
-    Private ReadOnly _isLoading As Boolean
-    Private ReadOnly _keyboardButton As NorthernApex.OnScreenKeyboardButton
-    Private _formValidator As NorthernApex.Windows.Forms.FormValidator
-
 End Class

@@ -301,7 +301,7 @@ Public Class JobTests
 
     ''' <summary>Registers every entry with the form's validator, as OptUtility_Config would.</summary>
     Private Shared Sub Register(o As FrmOptions)
-        Dim v = CType(Station.Field(o, "pValidator"), NorthernApex.Windows.Forms.FormValidator)
+        Dim v = CType(Station.Field(o, "mValidator"), NorthernApex.Windows.Forms.FormValidator)
         Dim c = App.Configuration
         v.AddNotBlank(o.txtCoreEndpointName, c.CoreEndPointName)
         v.AddNotBlank(o.txtStationName, c.StationName)
