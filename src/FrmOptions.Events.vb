@@ -10,7 +10,7 @@ Partial Public Class FrmOptions
     ''' Loads every field from App.Configuration. Everything inside runs only when HasAccess returns
     ''' true. Otherwise no text box is registered with mValidator and no check box is set.
     ''' </summary>
-    Private Sub OptUtility_Config()
+    Private Sub LoadOptions()
         CodeProtect.Start(Key.ENCRYPT)
         If CodeProtect.HasAccess(App.Product.KeyCode, App.EncryptionKey) Then
             mValidator.AddNotBlank(txtCoreEndpointName, App.Configuration.CoreEndPointName)
@@ -64,7 +64,7 @@ Partial Public Class FrmOptions
         CodeProtect.Reset()
     End Sub
 
-    Private Sub btnOK_Click(c As Object, e As EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         ' On a failed validation nothing is copied and DialogResult stays unset, so the dialog
         ' stays open.
         If VerifyAppSettings() Then
@@ -72,28 +72,28 @@ Partial Public Class FrmOptions
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
-    Private Sub btnCancel_Click(c As Object, e As EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         ' Nothing from the form is copied into the configuration here.
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
 #End Region
-    Private Sub OptPanelButtons_Click(c As Object, e As EventArgs) Handles btnIO.Click, btnSecurity.Click, btnRFIDReader.Click, btnGeneral.Click
+    Private Sub OptPanelButtons_Click(sender As Object, e As EventArgs) Handles btnIO.Click, btnSecurity.Click, btnRFIDReader.Click, btnGeneral.Click
         ' The handler is wired only to menu buttons. Any other sender would give Nothing.
-        Dim U As Button = TryCast(c, Button)
-        MenuTableLayoutPanelHighlight(U)
-        OptSetPanel(U)
+        Dim menuButton As Button = TryCast(sender, Button)
+        MenuTableLayoutPanelHighlight(menuButton)
+        OptSetPanel(menuButton)
     End Sub
 
 #Region "Security"
-    Private Sub btnSetNewPassword_Click(c As Object, e As EventArgs) Handles btnSetNewPassword.Click
+    Private Sub btnSetNewPassword_Click(sender As Object, e As EventArgs) Handles btnSetNewPassword.Click
         CodeProtect.Start(Key.DECRYPT)
         If CodeProtect.HasAccess(App.Product.KeyCode, App.EncryptionKey) Then
             ' Only the SHA256 result is stored and compared, so the entered password is hashed
             ' before the check.
             If NorthernApex.Utility.Security.EncryptStringSHA256(txtCurrentPassword.Text) = App.Configuration.InstalledResourceCode Then ' <--- Change the password setting          
                 If txtNewPassword1.Text = txtNewPassword2.Text Then
-                    App.Configuration.InstalledResourceCode = NorthernApex.Utility.Security.EncryptStringSHA256(txtNewPassword1.Text).ToString
+                    App.Configuration.InstalledResourceCode = NorthernApex.Utility.Security.EncryptStringSHA256(txtNewPassword1.Text)
                     ' The new password is saved here at once. Pressing Cancel on the dialog
                     ' afterwards does not undo it.
                     App.Configuration.Write()
@@ -122,29 +122,29 @@ Partial Public Class FrmOptions
         OptSetPanel(TryCast(Ctrl.Parent, TabPage), Nothing)
     End Sub
 
-    Private Sub OptSetPanel(c As Button)
-        If c IsNot Nothing Then
-            Dim F As TabPage
+    Private Sub OptSetPanel(menuButton As Button)
+        If menuButton IsNot Nothing Then
+            Dim page As TabPage
             ' Maps a menu button to its page by name: btnSecurity gives "tab" + "Security" =
             ' "tabSecurity". A new menu button needs a page named to match.
-            F = TryCast(FindControl(tbcPanels, "tab" + c.Name.Substring(3)), TabPage)
-            OptSetPanel(F, c)
+            page = TryCast(FindControl(tbcPanels, "tab" + menuButton.Name.Substring(3)), TabPage)
+            OptSetPanel(page, menuButton)
         End If
     End Sub
-    Private Sub OptSetPanel(c As TabPage, e As Button)
-        If c IsNot Nothing Then
+    Private Sub OptSetPanel(page As TabPage, menuButton As Button)
+        If page IsNot Nothing Then
             ' Reselecting the current page does nothing, so the title label is left as is.
-            If Not c.Equals(mCurrentTabPage) Then
-                tbcPanels.SelectedTab = c
-                mCurrentTabPage = c
+            If Not page.Equals(mCurrentTabPage) Then
+                tbcPanels.SelectedTab = page
+                mCurrentTabPage = page
                 'Then get the proper button item with the information to set the colors.
-                If e Is Nothing Then
+                If menuButton Is Nothing Then
                     ' Called from the validator without a button, so the linked menu button is
                     ' looked up for the title.
-                    e = FindLabelFromName(tlpMenu, NameOfActiveMenuTab(c))
+                    menuButton = FindMenuButton(tlpMenu, LinkedMenuButtonName(page))
                 End If
-                If e IsNot Nothing Then
-                    lblOptionName.Text = e.Text + " Configuration"
+                If menuButton IsNot Nothing Then
+                    lblOptionName.Text = menuButton.Text + " Configuration"
                 Else
                     ' Used when no menu button is linked to the page.
                     lblOptionName.Text = "Customer Configuration"

@@ -42,7 +42,7 @@ Partial Public Class FrmOptions
         MyBase.OnLoad(e)
 
         'set our version number
-        lblVersion.Text = "" & My.Application.Info.Version.ToString
+        lblVersion.Text = My.Application.Info.Version.ToString
 
         'disable everything if it is view only
         For Each t As Control In tbcPanels.TabPages
@@ -67,7 +67,7 @@ Partial Public Class FrmOptions
         AddHandler mValidator.MovingFocusToControl, AddressOf MValidator_MovingFocusToControl
 
         ' Called last, after the validator and its handler exist.
-        OptUtility_Config()
+        LoadOptions()
     End Sub
 
 End Class

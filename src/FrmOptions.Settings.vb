@@ -463,25 +463,25 @@ Partial Public Class FrmOptions
     ''' Returns Nothing when the panel is Nothing, when no control has that name, or when the match
     ''' is not a Button. The search covers nested containers as well as direct children.
     ''' </summary>
-    Private Function FindLabelFromName(c As TableLayoutPanel, e As String) As Button
-        If c Is Nothing Then Return Nothing
-        Return TryCast(FindControl(c, e), Button)
+    Private Function FindMenuButton(menu As TableLayoutPanel, buttonName As String) As Button
+        If menu Is Nothing Then Return Nothing
+        Return TryCast(FindControl(menu, buttonName), Button)
     End Function
 
     ''' <summary>
     ''' Checks all direct children first, then searches inside each child in Controls order. A
     ''' direct child therefore wins over a deeper control with the same name, and among deeper
-    ''' matches the first container in order wins. Returns Nothing when nothing matches. c must not
-    ''' be Nothing, which FindLabelFromName guards.
+    ''' matches the first container in order wins. Returns Nothing when nothing matches. parent must
+    ''' not be Nothing, which FindMenuButton guards.
     ''' </summary>
-    Private Function FindControl(c As Control, e As String) As Control
-        For Each c0 As Control In c.Controls
-            If c0.Name = e Then Return c0
+    Private Function FindControl(parent As Control, controlName As String) As Control
+        For Each child As Control In parent.Controls
+            If child.Name = controlName Then Return child
         Next
 
-        For Each c0 As Control In c.Controls
-            Dim c1 As Control = FindControl(c0, e)
-            If c1 IsNot Nothing Then Return c1
+        For Each child As Control In parent.Controls
+            Dim found As Control = FindControl(child, controlName)
+            If found IsNot Nothing Then Return found
         Next
 
         Return Nothing
@@ -495,35 +495,35 @@ Partial Public Class FrmOptions
     ''' Resets every menu button to the default colour before marking the given one, so at most one
     ''' button stays highlighted. Passing Nothing clears them all.
     ''' </summary>
-    Private Sub MenuTableLayoutPanelHighlight(c As Button)
+    Private Sub MenuTableLayoutPanelHighlight(menuButton As Button)
         ' Every child of tlpMenu is cast to Button, so any other control type placed in the panel
         ' throws InvalidCastException here.
-        For Each bb In tlpMenu.Controls
-            CType(bb, Button).BackColor = SystemColors.Control
+        For Each menuEntry In tlpMenu.Controls
+            CType(menuEntry, Button).BackColor = SystemColors.Control
         Next
-        If c IsNot Nothing Then
-            c.BackColor = Color.LightGreen
-            PointerBorder(c)
+        If menuButton IsNot Nothing Then
+            menuButton.BackColor = Color.LightGreen
+            PointerBorder(menuButton)
         End If
     End Sub
 
     ''' <summary>
     ''' Replaces the first three characters of the tab page's Name with "btn", so a page named
     ''' "tabGeneral" maps to "btnGeneral". A name shorter than three characters throws
-    ''' ArgumentOutOfRangeException, and c must not be Nothing. The result must equal a menu
-    ''' control's Name for FindLabelFromName to find it.
+    ''' ArgumentOutOfRangeException, and page must not be Nothing. The result must equal a menu
+    ''' control's Name for FindMenuButton to find it.
     ''' </summary>
-    Private Function NameOfActiveMenuTab(c As TabPage) As String
-        Return "btn" & c.Name.Substring(3)
+    Private Function LinkedMenuButtonName(page As TabPage) As String
+        Return "btn" & page.Name.Substring(3)
     End Function
 
     ''' <summary>
     ''' Marks the highlighted menu button with a thick dark border and gives the others a thin one.
     ''' </summary>
-    Private Sub PointerBorder(c As Button)
-        For Each bb As Button In tlpMenu.Controls
-            bb.FlatAppearance.BorderColor = If(bb Is c, Color.DarkGreen, SystemColors.ControlDark)
-            bb.FlatAppearance.BorderSize = If(bb Is c, 3, 1)
+    Private Sub PointerBorder(menuButton As Button)
+        For Each menuEntry As Button In tlpMenu.Controls
+            menuEntry.FlatAppearance.BorderColor = If(menuEntry Is menuButton, Color.DarkGreen, SystemColors.ControlDark)
+            menuEntry.FlatAppearance.BorderSize = If(menuEntry Is menuButton, 3, 1)
         Next
     End Sub
 

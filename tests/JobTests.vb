@@ -263,7 +263,7 @@ Public Class JobTests
                                            "station=", "open=True"}, seen)
                              Assert.Equal("Test Door", App.Configuration.StationName)
 
-                             ' Behind the check: entries registered as OptUtility_Config would, then checked in order.
+                             ' Behind the check: entries registered as LoadOptions would, then checked in order.
                              seen.Clear()
                              Using a = New Answers().When_(isPassword, Sub(f) Enter(f, "dorrelio")).When_(isOptions,
                                  Sub(f)
@@ -299,7 +299,7 @@ Public Class JobTests
         d.btnOK.PerformClick()
     End Sub
 
-    ''' <summary>Registers every entry with the form's validator, as OptUtility_Config would.</summary>
+    ''' <summary>Registers every entry with the form's validator, as LoadOptions would.</summary>
     Private Shared Sub Register(o As FrmOptions)
         Dim v = CType(Station.Field(o, "mValidator"), NorthernApex.Windows.Forms.FormValidator)
         Dim c = App.Configuration
