@@ -69,11 +69,11 @@ Partial Public Class FrmMain
     Private m_testScans As Boolean = False
 
     ''' <summary>
-    ''' c_TotalScannedItems holds the job row count, not a count of scans.
+    ''' c_TotalItems holds the job row count, not a count of scans.
     ''' </summary>
-    Private c_HScanItems As Integer = 0
-    Private c_UHScanItems As Integer = 0 ' Unexpected Scans
-    Private c_TotalScannedItems As Integer = 0
+    Private c_ExpectedScanItems As Integer = 0
+    Private c_UnexpectedScanItems As Integer = 0 ' Unexpected Scans
+    Private c_TotalItems As Integer = 0
 
     Public Const EVENTLOGGER_SOURCE = "DorreLio.ShippingPortal"
     Public Const EVENTLOGGER_LOGNAME = "DorreLio"
@@ -158,7 +158,7 @@ Partial Public Class FrmMain
         Me.Add_UnloadBtnColumn(Me.gvTags)
 
         AddHandler gvTags.CustomUnboundColumnData, AddressOf gvTags_CustomUnboundColumnData
-        AddHandler gvTags.RowStyle, AddressOf Me.GridView1_RowStyle
+        AddHandler gvTags.RowStyle, AddressOf Me.gvTags_RowStyle
         AddHandler gvTags.RowClick, AddressOf gvTags_RowClick
 
         DorreLio128Factory.Register()
@@ -212,7 +212,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub btnSubmit_Click(ByVal c As Object, ByVal e As EventArgs) Handles btnSubmit.Click
+    Private Sub btnSubmit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSubmit.Click
         ' isListUpdate is set around the load, so a second submit raised while it runs is
         ' ignored. Only this button requires m_Destination "Unloading".
         If Not Me.isListUpdate And Me.m_Destination = "Unloading" Then
@@ -222,7 +222,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub txtJobNbr_KeyPress(ByVal c As Object, ByVal e As KeyPressEventArgs) Handles txtJobNbr.KeyPress
+    Private Sub txtJobNbr_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtJobNbr.KeyPress
         Try
             If e.KeyChar = ControlChars.Cr AndAlso Not Me.isListUpdate Then
                 Me.isListUpdate = True
@@ -234,7 +234,7 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub Button7_Click(c As Object, ByVal e As EventArgs) Handles btnClear.Click
+    Private Sub btnClear_Click(sender As Object, ByVal e As EventArgs) Handles btnClear.Click
 
         If Me.mScanning Then
             Dim msg = "Inventory in Progress... Cannot Clear Inventory at this time."
@@ -255,13 +255,13 @@ Partial Public Class FrmMain
 
         Me.txtJobNbr.Text = String.Empty
 
-        c_HScanItems = 0
-        c_UHScanItems = 0
-        c_TotalScannedItems = 0
+        c_ExpectedScanItems = 0
+        c_UnexpectedScanItems = 0
+        c_TotalItems = 0
 
-        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_HScanItems)
-        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UHScanItems)
-        Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalScannedItems)
+        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_ExpectedScanItems)
+        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UnexpectedScanItems)
+        Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalItems)
 
         Me.lblExpectedScans.BackColor = System.Drawing.SystemColors.Control
         Me.lblTotalItems.BackColor = System.Drawing.SystemColors.Control
@@ -274,7 +274,7 @@ Partial Public Class FrmMain
     ''' row, selRows(0) throws and the Catch only logs. Only rows whose ScannedSuccess is True
     ''' can be reversed.
     ''' </summary>
-    Private Sub btnUnloadTag_Click(ByVal c As Object, ByVal e As EventArgs) Handles btnUnloadTag.Click
+    Private Sub btnUnloadTag_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUnloadTag.Click
         Try
             Dim selRows As Integer() = Me.gvTags.GetSelectedRows()
             Dim row As dsTagData.TagDataRow = CType(CType(Me.gvTags.GetRow(selRows(0)), DataRowView).Row, dsTagData.TagDataRow)
@@ -335,7 +335,7 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub btnMenu_Click(ByVal c As Object, ByVal e As EventArgs) Handles btnMenu.Click
+    Private Sub btnMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMenu.Click
         ' A reader that is not connected or not running is dropped before the menu opens.
         ' cmsMenu_Closed builds a new one, so opening and closing the menu restarts a stalled
         ' reader.
@@ -347,7 +347,7 @@ Partial Public Class FrmMain
         Me.cmsMenu.Show(Me.btnMenu.PointToScreen(New Point(0, 0)), ToolStripDropDownDirection.AboveRight)
     End Sub
 
-    Private Sub cmsMenu_Closed(ByVal c As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles cmsMenu.Closed
+    Private Sub cmsMenu_Closed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles cmsMenu.Closed
         If Me.mRFIDCtrl Is Nothing Then
             Create_RFID_Control()
         End If
@@ -356,7 +356,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' Paired with the rebuild in cbDestination_DropDownClosed.
     ''' </summary>
-    Private Sub cbDestination_DropDown(ByVal c As Object, ByVal e As EventArgs) Handles cbDestination.DropDown
+    Private Sub cbDestination_DropDown(ByVal sender As Object, ByVal e As EventArgs) Handles cbDestination.DropDown
         If Not Me.mRFIDCtrl Is Nothing AndAlso (Not Me.mRFIDCtrl.IsConnected Or Not Me.mRFIDCtrl.IsRunning) Then
             Me.mRFIDCtrl.Shutdown()
             Me.mRFIDCtrl = Nothing
@@ -368,7 +368,7 @@ Partial Public Class FrmMain
     ''' the chosen mode and saves the mode. The reader is recreated before the scanning check,
     ''' so it comes back even when the change is refused.
     ''' </summary>
-    Private Sub cbDestination_DropDownClosed(ByVal c As Object, ByVal e As EventArgs) Handles cbDestination.DropDownClosed
+    Private Sub cbDestination_DropDownClosed(ByVal sender As Object, ByVal e As EventArgs) Handles cbDestination.DropDownClosed
 
         If Me.mRFIDCtrl Is Nothing Then Create_RFID_Control()
         If Me.mScanning Then
@@ -388,14 +388,14 @@ Partial Public Class FrmMain
 
         Me.txtJobNbr.Text = String.Empty
 
-        c_HScanItems = 0
-        c_UHScanItems = 0
-        c_TotalScannedItems = 0
+        c_ExpectedScanItems = 0
+        c_UnexpectedScanItems = 0
+        c_TotalItems = 0
 
         Me.lblTagCount.Text = String.Format(Me.lblTagCount.Tag.ToString, 0)
-        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_HScanItems)
-        Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalScannedItems)
-        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UHScanItems)
+        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_ExpectedScanItems)
+        Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalItems)
+        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UnexpectedScanItems)
 
         Me.lblExpectedScans.BackColor = System.Drawing.SystemColors.Control
         Me.lblTotalItems.BackColor = System.Drawing.SystemColors.Control
@@ -424,7 +424,7 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub mnuOptions_Click(ByVal c As Object, ByVal e As EventArgs) Handles mnuOptions.Click
+    Private Sub mnuOptions_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOptions.Click
         Try
             If Me.mScanning Then
                 BigMessageBox.Show("Inventory in Progress... Cannot change Options at this time.", "Options Unavailable", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -532,13 +532,13 @@ Partial Public Class FrmMain
         End Try
     End Sub
 
-    Private Sub mnuTags_Click(ByVal c As Object, ByVal e As EventArgs) Handles mnuTags.Click
+    Private Sub mnuTags_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTags.Click
         Using frm As New FrmReport(Me.MECC_Core_Control)
             frm.ShowDialog()
         End Using
     End Sub
 
-    Private Sub mnuExit_Click(ByVal c As Object, ByVal e As EventArgs) Handles mnuExit.Click
+    Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
 
@@ -547,7 +547,7 @@ Partial Public Class FrmMain
     ''' deliberately down. A reader that was connected before gets one more period, and the flag
     ''' is cleared so the next expiry leaves the timer off.
     ''' </summary>
-    Private Sub tmrReaderStartupExpire_Tick(ByVal c As Object, ByVal e As EventArgs) Handles tmrReaderStartupExpire.Tick
+    Private Sub tmrReaderStartupExpire_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrReaderStartupExpire.Tick
         Try
             If mReaderCanError Then
                 Me.tmrReaderStartupExpire.Enabled = False
@@ -583,7 +583,7 @@ Partial Public Class FrmMain
     ''' One-shot. It clears the list, the flags and TagManager, so in "No Test" mode the same
     ''' tags are listed again on the next pass.
     ''' </summary>
-    Private Sub tmrCountResetCheck_Tick(ByVal c As Object, ByVal e As EventArgs) Handles tmrCountResetCheck.Tick
+    Private Sub tmrCountResetCheck_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrCountResetCheck.Tick
         Me.tmrCountResetCheck.Enabled = False
 
         If Not Me.ds Is Nothing Then
@@ -601,7 +601,7 @@ Partial Public Class FrmMain
     ''' 30 gives 30000 ms. That timer is armed only when it is idle, so later stops do not push
     ''' the reset back.
     ''' </summary>
-    Private Sub tmrDisableReadDelay_Tick(ByVal c As Object, ByVal e As EventArgs) Handles tmrDisableReadDelay.Tick
+    Private Sub tmrDisableReadDelay_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDisableReadDelay.Tick
         Me.tmrDisableReadDelay.Enabled = False
         Me.tmrStatusFlasher.Enabled = False
 
@@ -631,7 +631,7 @@ Partial Public Class FrmMain
     ''' default look, and unexpected rows are red or pink whether scanned or not. The focused
     ''' row gets the darker shade.
     ''' </summary>
-    Private Sub GridView1_RowStyle(ByVal c As Object, ByVal e As RowStyleEventArgs)
+    Private Sub gvTags_RowStyle(ByVal sender As Object, ByVal e As RowStyleEventArgs)
 
 
         If e.RowHandle >= 0 Then
@@ -671,7 +671,7 @@ Partial Public Class FrmMain
     ''' Runs every 500 ms while reading. A green blink command goes out only when
     ''' tmrStackLightReset is idle, so at most once per 1500 ms reset period.
     ''' </summary>
-    Private Sub tmrStatusFlasher_Tick(c As Object, e As EventArgs) Handles tmrStatusFlasher.Tick
+    Private Sub tmrStatusFlasher_Tick(sender As Object, e As EventArgs) Handles tmrStatusFlasher.Tick
 
         Try
             Blink_G120_Indicator()
@@ -717,7 +717,7 @@ Partial Public Class FrmMain
     ''' One-shot, 1500 ms after a blink command. The light goes back to solid green when the
     ''' server control is running, and solid red otherwise.
     ''' </summary>
-    Private Sub tmrStackLightReset_Tick(c As Object, e As EventArgs) Handles tmrStackLightReset.Tick
+    Private Sub tmrStackLightReset_Tick(sender As Object, e As EventArgs) Handles tmrStackLightReset.Tick
         Me.tmrStackLightReset.Enabled = False
 
         If Not Me.G120_IO Is Nothing AndAlso Me.G120_IO.IsRunning AndAlso App.Configuration.UserG120 Then
@@ -765,17 +765,17 @@ Partial Public Class FrmMain
 
         col.UnboundType = DevExpress.Data.UnboundColumnType.Object
 
-        Dim dt As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit = New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+        Dim pictureEdit As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit = New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
 
-        dt.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Zoom
+        pictureEdit.SizeMode = DevExpress.XtraEditors.Controls.PictureSizeMode.Zoom
 
-        col.ColumnEdit = dt
+        col.ColumnEdit = pictureEdit
 
         col.Width = 100
 
     End Sub
 
-    Private Sub gvTags_RowClick(c As Object, e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs) Handles gvTags.RowClick
+    Private Sub gvTags_RowClick(sender As Object, e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs) Handles gvTags.RowClick
 
         If (e.RowHandle <> -1) Then
 
@@ -975,10 +975,10 @@ Partial Public Class FrmMain
                     Next
                     ' The total is the number of job rows. Unexpected rows added later do not
                     ' change it, so it stays the target for the expected count.
-                    Me.c_TotalScannedItems = Me.gvTags.RowCount
-                    Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalScannedItems)
+                    Me.c_TotalItems = Me.gvTags.RowCount
+                    Me.lblTotalItems.Text = String.Format(Me.lblTotalItems.Tag.ToString, Me.c_TotalItems)
 
-                    If Me.c_TotalScannedItems > 0 Then
+                    If Me.c_TotalItems > 0 Then
                         Me.CalculateTotals()
                     End If
 
@@ -1004,9 +1004,9 @@ Partial Public Class FrmMain
     ''' </summary>
     Protected Sub CalculateTotals()
 
-        c_HScanItems = 0
+        c_ExpectedScanItems = 0
 
-        c_UHScanItems = 0
+        c_UnexpectedScanItems = 0
 
         Dim i As Integer
         For i = 0 To Me.gvTags.RowCount - 1
@@ -1014,23 +1014,23 @@ Partial Public Class FrmMain
             If Me.gvTags.GetRowCellValue(i, Me.colScannedSuccess) = True Then
 
                 If Me.gvTags.GetRowCellValue(i, Me.colExpected) = True Then
-                    c_HScanItems += 1
+                    c_ExpectedScanItems += 1
 
                 Else
-                    c_UHScanItems += 1
+                    c_UnexpectedScanItems += 1
                 End If
 
             End If
 
         Next
 
-        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_HScanItems)
-        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UHScanItems)
+        Me.lblExpectedScans.Text = String.Format(Me.lblExpectedScans.Tag.ToString, Me.c_ExpectedScanItems)
+        Me.lblUnexpectedScans.Text = String.Format(Me.lblUnexpectedScans.Tag.ToString, Me.c_UnexpectedScanItems)
 
         ' Green only when every job row is scanned. With 10 job rows, 10 scanned expected rows
         ' turn both labels green, while 9 leave them grey. With no rows, both counts are 0,
         ' which also gives green.
-        If (Me.c_HScanItems = Me.c_TotalScannedItems) Then
+        If (Me.c_ExpectedScanItems = Me.c_TotalItems) Then
             Me.lblExpectedScans.BackColor = System.Drawing.Color.LimeGreen
             Me.lblTotalItems.BackColor = System.Drawing.Color.LimeGreen
 
@@ -1040,7 +1040,7 @@ Partial Public Class FrmMain
 
         End If
         ' Any unexpected scan turns this label red, whatever the expected count.
-        If (Me.c_UHScanItems > 0) Then
+        If (Me.c_UnexpectedScanItems > 0) Then
             Me.lblUnexpectedScans.BackColor = System.Drawing.Color.Red
         Else
             Me.lblUnexpectedScans.BackColor = System.Drawing.SystemColors.Control
@@ -1872,7 +1872,7 @@ Partial Public Class FrmMain
 
             MECC_Core_Control = New CoreClientControl(App.Configuration.CoreEndPointName, ActivationKey)
 
-            AddHandler MECC_Core_Control.ConnectionStatusChanged, AddressOf CameraObsControl_ConnectionStatusChanged
+            AddHandler MECC_Core_Control.ConnectionStatusChanged, AddressOf MECC_Core_Control_ConnectionStatusChanged
 
             AddHandler MECC_Core_Control.AuthenticationChanged, AddressOf MECC_Core_Control_AuthenticationChanged
 
@@ -1897,7 +1897,7 @@ Partial Public Class FrmMain
 
             If Not MECC_Core_Control Is Nothing Then
 
-                RemoveHandler MECC_Core_Control.ConnectionStatusChanged, AddressOf CameraObsControl_ConnectionStatusChanged
+                RemoveHandler MECC_Core_Control.ConnectionStatusChanged, AddressOf MECC_Core_Control_ConnectionStatusChanged
 
                 RemoveHandler MECC_Core_Control.AuthenticationChanged, AddressOf MECC_Core_Control_AuthenticationChanged
 
@@ -1990,13 +1990,13 @@ Partial Public Class FrmMain
 
     End Sub
 
-    Private Sub CameraObsControl_ConnectionStatusChanged(sender As Object, connected As Boolean)
+    Private Sub MECC_Core_Control_ConnectionStatusChanged(sender As Object, connected As Boolean)
 
         Try
 
             If Me.InvokeRequired Then
 
-                Me.BeginInvoke(New CoreClientControl.ConnectionStatusChangedDelegate(AddressOf Me.CameraObsControl_ConnectionStatusChanged), sender, connected)
+                Me.BeginInvoke(New CoreClientControl.ConnectionStatusChangedDelegate(AddressOf Me.MECC_Core_Control_ConnectionStatusChanged), sender, connected)
 
             Else
                 AppLogger.LogMsg(LogLevel.Debug, "CabineTRACK Connection Status Changed: {0}", connected.ToString())
@@ -2026,7 +2026,7 @@ Partial Public Class FrmMain
             End If
 
         Catch ex As Exception
-            AppLogger.LogMsg(LogLevel.Error, "CameraObsControl_ConnectionStatusChanged EXCEPTION", ex.Message & ControlChars.NewLine & ex.ToString)
+            AppLogger.LogMsg(LogLevel.Error, "MECC_Core_Control_ConnectionStatusChanged EXCEPTION", ex.Message & ControlChars.NewLine & ex.ToString)
         End Try
     End Sub
 

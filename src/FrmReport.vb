@@ -47,7 +47,7 @@ Public Class FrmReport
         Me.Controls.AddRange(New Control() {lblJobNbr, Me.txtJobNbr, Me.btnList, Me.lvItems, Me.lblSummary})
     End Sub
 
-    Private Sub btnList_Click(c As Object, e As EventArgs) Handles btnList.Click
+    Private Sub btnList_Click(sender As Object, e As EventArgs) Handles btnList.Click
         Me.lvItems.Items.Clear()
 
         If Me.mCoreControl Is Nothing OrElse Not Me.mCoreControl.IsRunning Then
