@@ -118,7 +118,7 @@ Partial Public Class FrmMain
 
         Me.RestoreWindowState()
 
-        AppLogger.Add(New WindowsEventLogLogger(LogLevel.Debug, "DorreLio.ShippingPortal", "DorreLio"))
+        AppLogger.Add(New WindowsEventLogLogger(LogLevel.Debug, EVENTLOGGER_SOURCE, EVENTLOGGER_LOGNAME))
 
         Try
             If App.Configuration.VerboseLoggingEnabled Then
@@ -284,16 +284,16 @@ Partial Public Class FrmMain
                 Return
             End If
 
-            ' The grid Id, with "4000" in front, goes to the same converters that take
+            ' The grid Id, with the PC word in front, goes to the same converters that take
             ' GetHexStringFull in RFIDCtrl_TagsObserved.
-            Dim MC128 As DorreLio128 = DorreLio128.TryConvertTagHexToDorreLio128("4000" & row.Id)
+            Dim MC128 As DorreLio128 = DorreLio128.TryConvertTagHexToDorreLio128(EPCEncoding.PC_WORD_128 & row.Id)
 
             ' Antenna and RSSI are 0 because no read lies behind this observation. Expected
             ' rows log UnloadingRemoved; others log UnexpectedRemoved.
-            Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, DorreLio128.TryConvertTagHexToEPCEncoding("4000" & row.Id), row.TID, 0, 0, _
+            Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, DorreLio128.TryConvertTagHexToEPCEncoding(EPCEncoding.PC_WORD_128 & row.Id), row.TID, 0, 0, _
                                                                      App.Configuration.StationName, "", _
                                                                      If(Me.gvTags.GetRowCellValue(selRows(0), Me.colExpected) = True, Observation.ObservationType.UnloadingRemoved, Observation.ObservationType.UnexpectedRemoved), _
-                                                                     CStr(0), CShort(MC128.FilterValue), 0, "", "")
+                                                                     "0", MC128.FilterValue, 0, "", "")
 
             newOBS.TagType = MC128.TagType
 
@@ -987,7 +987,7 @@ Partial Public Class FrmMain
                 Else
                     Dim Warning As String = "Inspection is in Progress... Cannot Retrieve other Inspections at this time."
 
-                    Dim result As DialogResult = BigMessageBox.Show(Warning, "Inspection in Progress", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    BigMessageBox.Show(Warning, "Inspection in Progress", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If
 
@@ -1123,7 +1123,6 @@ Partial Public Class FrmMain
         If Me.InvokeRequired Then
             Me.BeginInvoke(New IOControl.InputChangedDelegate(AddressOf G120_IO_InputChanged), caller, inputChange)
         Else
-            Dim index = inputChange.Index
             Handle_G120_IO_InputChange(inputChange)
 
         End If
@@ -1602,9 +1601,9 @@ Partial Public Class FrmMain
                             Dim tagStat As TagManager.TagStatus = mTagMgr.AddTag(Item.EPCTag.GetHexStringFull)
 
                             intSwitch = 1
-                            ' Only a status of 0 goes on. Any other status from TagManager
-                            ' drops this read without an observation.
-                            If tagStat = 0 Then
+                            ' Only Report goes on. Any other status from TagManager drops this
+                            ' read without an observation.
+                            If tagStat = TagManager.TagStatus.Report Then
                                 MC128 = DorreLio128.TryConvertTagHexToDorreLio128(Item.EPCTag.GetHexStringFull)
 
                                 ' Return leaves the whole handler, so reads still pending in
@@ -1615,10 +1614,10 @@ Partial Public Class FrmMain
 
                                 intSwitch = 3
 
-                                Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, Item.EPCTag, Item.SerializedTIDString, Item.Antenna, CInt(Item.RSSI.ToString), _
+                                Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, Item.EPCTag, Item.SerializedTIDString, Item.Antenna, Item.RSSI, _
                                                                                          App.Configuration.StationName, CertType, _
                                                                                          Observation.ObservationType.Unloading, _
-                                                                                         CStr(Item.Antenna), CShort(MC128.FilterValue), 0, "", "")
+                                                                                         CStr(Item.Antenna), MC128.FilterValue, 0, "", "")
 
                                 newOBS.TagType = MC128.TagType
 
@@ -1656,9 +1655,7 @@ Partial Public Class FrmMain
                                         Case 15
                                             tagtype = "Unknown"
                                         Case Else
-                                            Dim tagTypeEnum As Short
-                                            tagTypeEnum = MC128.TagType
-                                            tagtype = tagTypeEnum.ToString
+                                            tagtype = MC128.TagType.ToString
                                     End Select
 
                                     Dim DBSources As dsTagData.TagDataRow
@@ -1727,7 +1724,7 @@ Partial Public Class FrmMain
 
                             intSwitch = 1
 
-                            If tagStat = 0 Then
+                            If tagStat = TagManager.TagStatus.Report Then
                                 MC128 = DorreLio128.TryConvertTagHexToDorreLio128(Item.EPCTag.GetHexStringFull)
 
                                 If MC128 Is Nothing Then Return
@@ -1792,10 +1789,10 @@ Partial Public Class FrmMain
                                 ' stop arms it again.
                                 If Me.tmrCountResetCheck.Enabled Then Me.tmrCountResetCheck.Enabled = False
                                 intSwitch = 4
-                                Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, Item.EPCTag, Item.SerializedTIDString, Item.Antenna, CInt(Item.RSSI.ToString), _
+                                Dim newOBS As New NorthernApex.DorreLio.Core.Observation(Now, Item.EPCTag, Item.SerializedTIDString, Item.Antenna, Item.RSSI, _
                                                                                    App.Configuration.StationName, CertType, _
                                                                                    Observation.ObservationType.Expected, _
-                                                                                   CStr(Item.Antenna), CShort(MC128.FilterValue), 0, "", "")
+                                                                                   CStr(Item.Antenna), MC128.FilterValue, 0, "", "")
 
                                 newOBS.TagType = MC128.TagType
 
